@@ -18,7 +18,9 @@ Public MustInherit Class FormDriver
     Public Sub Dispose() Implements IDisposable.Dispose
         My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Terminal Server Client", False)
         Environment.CurrentDirectory = OldDirectory
-        Directory.Delete(WorkFolder, True)
+        ' ZipFile.ExtractToDirectory leaves a folder literally named "C:\ZenviNix Data" here, which
+        ' Directory.Delete can't reach under MONO_IOMAP=all.
+        Process.Start("rm", "-rf """ & WorkFolder & """").WaitForExit()
     End Sub
 
     ' Enters the hosts as Remote Desktop's MRU0, MRU1, ... values, in place of any before.
@@ -54,8 +56,13 @@ Public MustInherit Class FormDriver
                 End Try
             End Sub)
         ui.SetApartmentState(Threading.ApartmentState.STA)
+        ui.IsBackground = True
         ui.Start()
-        ui.Join()
+        If Not ui.Join(TimeSpan.FromMinutes(1)) Then
+            ui.Abort()
+            ui.Join()
+            Throw New TimeoutException("The form is still busy after a minute")
+        End If
         If failure IsNot Nothing Then Throw New Exception("On the UI thread", failure)
     End Sub
 
