@@ -159,9 +159,9 @@ Public Class MainForm
                 End If
                 Me.Refresh()
                 If (Dir(CancelLogName)) <> "" Then
-                    System.Threading.Thread.ResetAbort()
                     Application.ExitThread()
                     Application.Exit()
+                    Exit Sub
                 End If
                 Application.DoEvents()
                 System.Threading.Thread.Sleep(2000)
@@ -169,9 +169,9 @@ Public Class MainForm
                 ' 2400 seconds is 40 minutes.
                 If DateDiff(DateInterval.Second, StartDateTime, Now, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 2400 Then
                     MsgBox("Error copying data - process has timed out. Verify your internet connection," & vbCrLf & "restart the application, and then try again.", , "Timeout Error")
-                    System.Threading.Thread.ResetAbort()
                     Application.ExitThread()
                     Application.Exit()
+                    Exit Sub
                 End If
                 ' Only dbBackup.log ends the wait, which is why it is deleted before mstsc starts;
                 ' a leftover copy would end the loop at once.

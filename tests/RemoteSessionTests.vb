@@ -48,6 +48,23 @@ Public Class RemoteSessionTests
     End Sub
 
     <Fact>
+    Public Sub CancelEndsAFetchFromAServerThatNeverAnswersWithNoMessage()
+        Directory.Delete(Path.Combine(Servers, "srv2.vendor.example"))
+        OnUiThread(Sub(form)
+                       Dim clickCancel As New Timer With {.Interval = 3000}
+                       AddHandler clickCancel.Tick, Sub()
+                                                        clickCancel.Stop()
+                                                        CType(Find(form, "CloseApp"), Button).PerformClick()
+                                                    End Sub
+                       clickCancel.Start()
+                       CType(Find(form, "ComboBoxServers"), ComboBox).SelectedIndex = 1
+                       CType(Find(form, "FetchData"), Button).PerformClick()
+                   End Sub)
+        Assert.True(File.Exists(Path.Combine(DataFolder, "cancel.log")))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub ConnectRunsTheRemoteDesktopClientOnADesktopSessionFile()
         Dim output As String = Path.Combine(WorkFolder, "stdout.txt")
         OnUiThread(Sub(form) WithStandardOutputIn(output, AddressOf CType(Find(form, "RDP"), Button).PerformClick))
