@@ -125,6 +125,8 @@ Public Class MainForm
             Shell("mstsc " & Chr(34) & tRDPFile & Chr(34), AppWinStyle.MinimizedFocus)
         Catch ex As Exception
             MsgBox(ex.HResult & ": " & ex.Message & vbCrLf & vbCrLf & "Restart the application and then try again.", , "Unexpected Error")
+            Application.Exit()
+            Exit Sub
         End Try
         'Now check to see if the zip file exists - if it does, we need to do some extra stuff
         Try
@@ -140,6 +142,8 @@ Public Class MainForm
                         oRead.Close()
                         oRead = Nothing
                     Catch ex As Exception
+                        If oRead IsNot Nothing Then oRead.Close()
+                        oRead = Nothing
                     End Try
                     ' The estimate is 30 seconds, plus the first line of zip.log divided by
                     ' 914000, minus the seconds since StartDateTime. For example, 9140000 gives 30
@@ -186,18 +190,11 @@ Public Class MainForm
             MsgBox(ex.HResult & ": " & ex.Message & vbCrLf & vbCrLf & "Restart the application and then try again.", , "Unexpected Error")
         End Try
 
-        ' ExtractToDirectory throws if an entry's file already exists, and Rename throws if the
-        ' target name exists. Both old names are therefore removed first.
+        ' ExtractToDirectory throws if an entry's file already exists, so that name is removed
+        ' first. Rename throws if the target name exists, so the local copy is removed only once
+        ' the extraction has worked, and is kept when no new zip came or it is damaged.
         Try
             Kill(FolderPath & "\ZenviNix_File_Server.accdb")
-        Catch
-        End Try
-        Try
-            If tStr = "" Then
-                Kill(FolderPath & "\" & "ZenviNix File Server.accdb")
-            Else
-                Kill(FolderPath & "\" & tStr & "ZenviNix File Server.accdb")
-            End If
         Catch
         End Try
         Try
@@ -207,6 +204,14 @@ Public Class MainForm
 
         Try
             ZipFile.ExtractToDirectory(ZipFullFilename, FolderPath)
+            Try
+                If tStr = "" Then
+                    Kill(FolderPath & "\" & "ZenviNix File Server.accdb")
+                Else
+                    Kill(FolderPath & "\" & tStr & "ZenviNix File Server.accdb")
+                End If
+            Catch
+            End Try
             ' Adds the server prefix and swaps underscores for spaces, e.g. "srv1ZenviNix File
             ' Server.accdb".
             Rename(FolderPath & "\ZenviNix_File_Server.accdb", FolderPath & "\" & tStr & "ZenviNix File Server.accdb")

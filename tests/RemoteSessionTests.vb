@@ -48,6 +48,16 @@ Public Class RemoteSessionTests
     End Sub
 
     <Fact>
+    Public Sub FetchDataKeepsTheLocalCopyWhenTheServersZipIsDamaged()
+        File.WriteAllBytes(ServerFile("srv2.vendor.example", "ZenviNix_File_Server.accdb"), {2})
+        File.WriteAllText(ServerFile("srv2.vendor.example", "dbBackup.zip"), "damaged")
+        File.WriteAllBytes(Path.Combine(DataFolder, "srv2ZenviNix File Server.accdb"), {1})
+        Fetch()
+        Assert.Equal({1}, File.ReadAllBytes(Path.Combine(DataFolder, "srv2ZenviNix File Server.accdb")))
+        Assert.StartsWith("Unexpected Error: ", Assert.Single(Messages))
+    End Sub
+
+    <Fact>
     Public Sub CancelEndsAFetchFromAServerThatNeverAnswersWithNoMessage()
         Directory.Delete(Path.Combine(Servers, "srv2.vendor.example"))
         OnUiThread(Sub(form)
