@@ -301,12 +301,10 @@ Public Class MainForm
         Dim i As Integer = 0
         On Error GoTo Failure
         For i = 0 To 100
-            Dim temp As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Terminal Server Client\Default", "MRU" & i.ToString, Nothing)
-            ZenviNixServer = temp
+            ZenviNixServer = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Terminal Server Client\Default", "MRU" & i.ToString, Nothing)
             If (ZenviNixServer Like "*.vendor.example") Then
                 ServerArray(TotalServers) = ZenviNixServer
-                temp = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Terminal Server Client\Servers\" & ZenviNixServer, "UsernameHint", Nothing)
-                ZenviNixUser = temp
+                ZenviNixUser = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Terminal Server Client\Servers\" & ZenviNixServer, "UsernameHint", Nothing)
                 UserArray(TotalServers) = ZenviNixUser
                 TotalServers += 1
             End If
