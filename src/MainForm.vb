@@ -148,7 +148,7 @@ Public Class MainForm
                     ' The estimate is 30 seconds, plus the first line of zip.log divided by
                     ' 914000, minus the seconds since StartDateTime. For example, 9140000 gives 30
                     ' + 10 = 40, so 15 seconds after a file appeared the label shows 25.
-                    TimeRemaining = 30 + CLng(OneSecDiff / 914000) - DateDiff(DateInterval.Second, StartDateTime, Now, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                    TimeRemaining = 30 + CLng(OneSecDiff / 914000) - DateDiff(DateInterval.Second, StartDateTime, Now)
                     If TimeRemaining > 0 Then
                         Me.lblStatus.Text = "Updating zip file - approximately " & TimeRemaining & " seconds remaining."
                     Else
@@ -171,7 +171,7 @@ Public Class MainForm
                 System.Threading.Thread.Sleep(2000)
 
                 ' 2400 seconds is 40 minutes.
-                If DateDiff(DateInterval.Second, StartDateTime, Now, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 2400 Then
+                If DateDiff(DateInterval.Second, StartDateTime, Now) > 2400 Then
                     MsgBox("Error copying data - process has timed out. Verify your internet connection," & vbCrLf & "restart the application, and then try again.", , "Timeout Error")
                     Application.ExitThread()
                     Application.Exit()
@@ -314,7 +314,7 @@ Public Class MainForm
         If TotalServers > 1 Then
             ComboBoxServers.Visible = True
             For i = 1 To TotalServers
-                Me.ComboBoxServers.Items.Add(Me.ServerArray((i - 1)))
+                Me.ComboBoxServers.Items.Add(Me.ServerArray(i - 1))
             Next
             Me.ComboBoxServers.Text = ServerArray(0)
             Me.ComboBoxServers.Select()
