@@ -11,7 +11,7 @@ Public Class MainForm
     Public ZipFullFilename As String = FolderPath & "\" & "dbBackup.zip"
     Public LogName As String = FolderPath & "\" & "dbBackup.log"
     Public tRDPFile As String = FolderPath & "\" & "temp.rdp"
-    Public tRDPFile1 As String = FolderPath & "\" & "Remote.rdp"
+    Public RemoteRDPFile As String = FolderPath & "\" & "Remote.rdp"
     Public RefreshFlag As String = FolderPath & "\" & "refresh.flg"
     Public ZipLogname As String = FolderPath & "\" & "zip.log"
     Public ZenviNixServer As String
@@ -35,7 +35,7 @@ Public Class MainForm
     End Sub
     Private Sub FetchData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FetchData.Click
         Dim StartDateTime As DateTime = Now
-        Dim tStr As String = ""
+        Dim ServerPrefix As String = ""
         Dim OneSecDiff As Long = 0
         Dim TimeRemaining As Long = 0
         Try
@@ -77,9 +77,9 @@ Public Class MainForm
             If TotalServers > 1 Then
                 ZenviNixServer = ComboBoxServers.Text
                 ' The part before the first dot becomes the local file prefix, e.g.
-                ' "srv1.vendor.example" gives "srv1". With one server tStr stays "", so no prefix
-                ' is added.
-                tStr = Mid(ZenviNixServer, 1, InStr(ZenviNixServer, ".") - 1)
+                ' "srv1.vendor.example" gives "srv1". With one server ServerPrefix stays "", so no
+                ' prefix is added.
+                ServerPrefix = Mid(ZenviNixServer, 1, InStr(ZenviNixServer, ".") - 1)
             Else
                 ZenviNixServer = ServerArray(0)
             End If
@@ -205,19 +205,19 @@ Public Class MainForm
         Try
             ZipFile.ExtractToDirectory(ZipFullFilename, FolderPath)
             Try
-                If tStr = "" Then
+                If ServerPrefix = "" Then
                     Kill(FolderPath & "\" & "ZenviNix File Server.accdb")
                 Else
-                    Kill(FolderPath & "\" & tStr & "ZenviNix File Server.accdb")
+                    Kill(FolderPath & "\" & ServerPrefix & "ZenviNix File Server.accdb")
                 End If
             Catch
             End Try
             ' Adds the server prefix and swaps underscores for spaces, e.g. "srv1ZenviNix File
             ' Server.accdb".
-            Rename(FolderPath & "\ZenviNix_File_Server.accdb", FolderPath & "\" & tStr & "ZenviNix File Server.accdb")
+            Rename(FolderPath & "\ZenviNix_File_Server.accdb", FolderPath & "\" & ServerPrefix & "ZenviNix File Server.accdb")
             Me.lblStatus.Text = "Download completed successfully."
             Me.Refresh()
-            MsgBox("File server successfully downloaded as: " & vbCrLf & vbCrLf & FolderPath & "\" & tStr & "ZenviNix File Server.accdb" & vbCrLf & vbCrLf & "You can now use local copies of ZenviNix Manager and ZenviNix Client for reporting.", , "Function Complete")
+            MsgBox("File server successfully downloaded as: " & vbCrLf & vbCrLf & FolderPath & "\" & ServerPrefix & "ZenviNix File Server.accdb" & vbCrLf & vbCrLf & "You can now use local copies of ZenviNix Manager and ZenviNix Client for reporting.", , "Function Complete")
         Catch ex As Exception
             MsgBox(ex.HResult & ": " & ex.Message & vbCrLf & vbCrLf & "Restart the application and then try again.", , "Unexpected Error")
         End Try
@@ -239,7 +239,7 @@ Public Class MainForm
         End Try
 
         Try
-            Kill(tRDPFile1)
+            Kill(RemoteRDPFile)
         Catch
         End Try
 
@@ -326,7 +326,7 @@ Failure:
     End Function
 
     Private Sub RDP_Click(sender As System.Object, e As System.EventArgs) Handles RDP.Click
-        Dim tStr As String = ""
+        Dim ServerPrefix As String = ""
         Try
             Me.CloseApp.Text = "E&xit"
             If (Dir(FolderPath, vbDirectory)) = "" Then MkDir(FolderPath)
@@ -337,18 +337,18 @@ Failure:
         Try
             ' The file is kept after Shell because mstsc reads it after Shell returns.
             ' FetchData_Click's cleanup removes it.
-            Kill(tRDPFile1)
+            Kill(RemoteRDPFile)
         Catch
         End Try
 
         Try
             If TotalServers > 1 Then
                 ZenviNixServer = ComboBoxServers.Text
-                tStr = Mid(ZenviNixServer, 1, InStr(ZenviNixServer, ".") - 1)
+                ServerPrefix = Mid(ZenviNixServer, 1, InStr(ZenviNixServer, ".") - 1)
             Else
                 ZenviNixServer = ServerArray(0)
             End If
-            oWrite = File.CreateText(tRDPFile1)
+            oWrite = File.CreateText(RemoteRDPFile)
             oWrite.WriteLine("redirectclipboard:i:1")
             oWrite.WriteLine("redirectprinters:i:1")
             oWrite.WriteLine("devicestoredirect:s:*")
@@ -369,7 +369,7 @@ Failure:
             oWrite.WriteLine("gatewayhostname:s:")
             oWrite.Close()
             oWrite = Nothing
-            Shell("mstsc " & Chr(34) & tRDPFile1 & Chr(34), AppWinStyle.MinimizedFocus)
+            Shell("mstsc " & Chr(34) & RemoteRDPFile & Chr(34), AppWinStyle.MinimizedFocus)
         Catch ex As Exception
             MsgBox(ex.HResult & ": " & ex.Message & vbCrLf & vbCrLf & "Restart the application and then try again.", , "Unexpected Error")
         End Try
